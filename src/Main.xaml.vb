@@ -132,7 +132,9 @@ Partial Public Class Main
         If Not Directory.Exists(Path & "\Notes.res\TextNotes") Then
             Directory.CreateDirectory(Path & "\Notes.res\TextNotes")
         End If
-        CType(NotesPanel.Children(SelectedNoteIndex), Note).Save(Txt.Text)
+        If SelectedNoteIndex > -1 Then
+            CType(NotesPanel.Children(SelectedNoteIndex), Note).Save(Txt.Text)
+        End If
         Dim Settings As String
         Settings = "[Font]" & vbCrLf
         Settings &= "Name=" & Options.FontsBox.Text & vbCrLf
@@ -194,6 +196,9 @@ Partial Public Class Main
                     CType(NotesPanel.Children(NotesPanel.Children.IndexOf(e.Source)), Note).Delete()
                 Else
                     Dim tmpint As Integer = NotesPanel.Children.IndexOf(e.Source)
+                    ' Clearing the selection first saves the text and unselects the note being
+                    ' deleted, so the note that takes its index keeps its own text.
+                    SelectedNoteIndex = -1
                     CType(NotesPanel.Children(NotesPanel.Children.IndexOf(e.Source)), Note).Delete()
                     SelectedNoteIndex = tmpint
                 End If
