@@ -72,12 +72,13 @@ Partial Public Class Main
         Dim i2 As Integer
         If File.Exists(Path & "\Notes.res\Settings.ini") Then
             Dim Lines() As String = System.IO.File.ReadAllLines(Path & "\Notes.res\Settings.ini")
-            ' Sections run from a [Font] or [Effects] header to [End]. The key is the text before
-            ' the first "=", and the value is the text after the last "=".
+            ' Sections run from a [Font] or [Effects] header to [End], or to the end of a file that
+            ' lacks it. The key is the text before the first "=", and the value is the text after
+            ' the last "=".
             For i2 = 0 To Lines.Length - 1
                 If Lines(i2) = "[Font]" Then
                     i2 += 1
-                    Do While Lines(i2) <> "[End]" And i2 <= Lines.Length - 1
+                    Do While i2 <= Lines.Length - 1 AndAlso Lines(i2) <> "[End]"
                         ' A line with no "=" makes Left throw, and each Try skips that line for
                         ' that key.
                         Try
@@ -102,9 +103,9 @@ Partial Public Class Main
                         i2 += 1
                     Loop
                 End If
-                If Lines(i2) = "[Effects]" Then
+                If i2 <= Lines.Length - 1 AndAlso Lines(i2) = "[Effects]" Then
                     i2 += 1
-                    Do While Lines(i2) <> "[End]" And i2 <= Lines.Length - 1
+                    Do While i2 <= Lines.Length - 1 AndAlso Lines(i2) <> "[End]"
                         Try
                             If (Left(Lines(i2), InStr(Lines(i2), "=") - 1) = "Enabled") Then
                                 Options.EnableGlow.IsChecked = CType(Right(Lines(i2), Lines(i2).Length - InStrRev(Lines(i2), "=")), Boolean)

@@ -106,11 +106,15 @@ Class Options
     End Sub
 
     Private Sub FontsBox_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FontsBox.DropDownClosed
+        ' With no font selected, closing the list without a pick leaves the font as it is.
+        If FontsBox.SelectedValue Is Nothing Then Exit Sub
         par.Txt.FontFamily = FontsBox.SelectedValue
         par.Flyout.Txt.FontFamily = FontsBox.SelectedValue
     End Sub
 
     Private Sub FontSizeBox_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FontSizeBox.DropDownClosed
+        ' With no size selected, closing the list without a pick leaves the size as it is.
+        If FontSizeBox.SelectedItem Is Nothing Then Exit Sub
         par.Txt.FontSize = CType(FontSizeBox.SelectedItem, ComboBoxItem).Content
         par.Flyout.Txt.FontSize = CType(FontSizeBox.SelectedItem, ComboBoxItem).Content
     End Sub

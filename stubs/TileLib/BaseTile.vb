@@ -27,6 +27,11 @@ Public Class BaseTile
     ''' be shown again.
     ''' </summary>
     Private Sub Show(ByVal Content As UserControl)
+        ' Content that is shown already keeps its window, which is brought to the front.
+        If TypeOf Content.Parent Is Window Then
+            CType(Content.Parent, Window).Activate()
+            Exit Sub
+        End If
         Dim Window As New Window With {.Content = Content, .SizeToContent = SizeToContent.WidthAndHeight}
         AddHandler Window.Closed, Sub() Window.Content = Nothing
         Window.Show()
