@@ -196,12 +196,12 @@ Partial Public Class Main
                     SelectedNoteIndex = NotesPanel.Children.IndexOf(e.Source) - 1
                     CType(NotesPanel.Children(NotesPanel.Children.IndexOf(e.Source)), Note).Delete()
                 Else
-                    Dim tmpint As Integer = NotesPanel.Children.IndexOf(e.Source)
+                    Dim DeletedIndex As Integer = NotesPanel.Children.IndexOf(e.Source)
                     ' Clearing the selection first saves the text and unselects the note being
                     ' deleted, so the note that takes its index keeps its own text.
                     SelectedNoteIndex = -1
                     CType(NotesPanel.Children(NotesPanel.Children.IndexOf(e.Source)), Note).Delete()
-                    SelectedNoteIndex = tmpint
+                    SelectedNoteIndex = DeletedIndex
                 End If
             End If
         End If
