@@ -9,21 +9,21 @@ Friend Class BaseTile
     Public Sub New()
         MyBase.New()
     End Sub
-    Public Overloads Overrides Function Load() As System.Windows.Controls.UserControl
+    Public Overrides Function Load() As System.Windows.Controls.UserControl
         Content = New Main()
         Return Content.Load()
     End Function
-    Public Overloads Overrides Sub Unload()
+    Public Overrides Sub Unload()
         MyBase.Unload()
         Content.UnLoad()
     End Sub
-    Public Overloads Overrides Sub ShowFlyout()
+    Public Overrides Sub ShowFlyout()
         ' Set before the base call, so the flyout built by GetFlyout is in place when the base
         ' method runs.
         FlyoutContent = Content.GetFlyout
         MyBase.ShowFlyout()
     End Sub
-    Public Overloads Overrides Sub ShowOptions()
+    Public Overrides Sub ShowOptions()
         OptionsContent = CType(Content.GetOptions, Windows.Controls.UserControl)
         MyBase.ShowOptions()
     End Sub
